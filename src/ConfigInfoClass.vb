@@ -14,9 +14,9 @@ Public Class ConfigInfoClass
     '  仮引数で渡されたConfigInfoDataクラス変数に設定情報を読み込みます
     Public Sub getInfoData(ByRef cls As ConfigInfoData)
         Dim fname As String
-        ' Cuts the executable path at its last backslash, so "D:\Apps\mine.exe" becomes
+        ' Cuts the executable path at its last folder separator, so "D:\Apps\mine.exe" becomes
         ' "D:\Apps\config.xml".
-        fname = System.Windows.Forms.Application.ExecutablePath.Substring(0, System.Windows.Forms.Application.ExecutablePath.LastIndexOf("\")) & "\config.xml"
+        fname = System.Windows.Forms.Application.ExecutablePath.Substring(0, System.Windows.Forms.Application.ExecutablePath.LastIndexOf(IO.Path.DirectorySeparatorChar)) & IO.Path.DirectorySeparatorChar & "config.xml"
         Dim serializer2 As New XmlSerializer(GetType(ConfigInfoData))
 
         Dim s2 As System.IO.FileStream
@@ -150,7 +150,7 @@ Public Class ConfigInfoClass
     '  仮引数で渡されたConfigInfoDataクラス変数の設定情報をファイルに書き込みます
     Public Sub setInfoData(ByRef cls As ConfigInfoData)
         Dim fname As String
-        fname = System.Windows.Forms.Application.ExecutablePath.Substring(0, System.Windows.Forms.Application.ExecutablePath.LastIndexOf("\")) & "\config.xml"
+        fname = System.Windows.Forms.Application.ExecutablePath.Substring(0, System.Windows.Forms.Application.ExecutablePath.LastIndexOf(IO.Path.DirectorySeparatorChar)) & IO.Path.DirectorySeparatorChar & "config.xml"
 
         Dim s2 As System.IO.FileStream
         Dim serializer2 As New XmlSerializer(GetType(ConfigInfoData))

@@ -128,14 +128,14 @@ Public Class frm_BigMineMain
             menu_SPTatami.Checked = False
         End If
 
-        ' path keeps the trailing backslash, so file names are joined directly onto it.
-        path = Application.ExecutablePath.Substring(0, Application.ExecutablePath.LastIndexOf("\") + 1)
-        bmp_flag = New Bitmap(path & "e\flag.bmp")
+        ' path keeps the trailing folder separator, so file names are joined directly onto it.
+        path = Application.ExecutablePath.Substring(0, Application.ExecutablePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
+        bmp_flag = New Bitmap(path & "e/flag.bmp")
         ' Pure white (255, 255, 255) in these bitmaps is treated as transparent.
         bmp_flag.MakeTransparent(Color.FromArgb(255, 255, 255))
-        bmp_question = New Bitmap(path & "e\question.bmp")
+        bmp_question = New Bitmap(path & "e/question.bmp")
         bmp_question.MakeTransparent(Color.FromArgb(255, 255, 255))
-        bmp_bomb = New Bitmap(path & "e\bomb.bmp")
+        bmp_bomb = New Bitmap(path & "e/bomb.bmp")
         bmp_bomb.MakeTransparent(Color.FromArgb(255, 255, 255))
 
         nasm = Reflection.Assembly.GetExecutingAssembly() 'アセンブリを取得
@@ -1263,7 +1263,12 @@ to_to_next:
 
 #Region "ヘルプ内容へ"
     Private Sub menu_help_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menu_help.Click
-        System.Diagnostics.Process.Start(path & "\mine_help.chm")
+        ' Mono on Linux cannot open a document by itself, so the file goes to xdg-open there.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            System.Diagnostics.Process.Start("xdg-open", """" & path & "mine_help.chm""")
+        Else
+            System.Diagnostics.Process.Start(path & "mine_help.chm")
+        End If
     End Sub
 #End Region
 
