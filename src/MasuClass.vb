@@ -109,8 +109,9 @@ Public Class MasuClass
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
         MyBase.OnMouseDown(e)
         If v_isEnd Then Exit Sub
-        If e.Button = MouseButtons.Left Then is_LDown = True
-        If e.Button = MouseButtons.Right Then is_RDown = True
+        ' Mono は押したままのボタンも e.Button に入れる
+        If (e.Button And MouseButtons.Left) <> 0 Then is_LDown = True
+        If (e.Button And MouseButtons.Right) <> 0 Then is_RDown = True
         If is_LRMode Then Exit Sub
         If is_LDown And is_RDown Then
             '両ボタン
@@ -143,8 +144,10 @@ Public Class MasuClass
         MyBase.OnMouseUp(e)
         If v_isEnd Then Exit Sub
         Dim isIn As Boolean = e.X >= 0 And e.X < Me.Width And e.Y >= 0 And e.Y < Me.Height
-        If e.Button = MouseButtons.Left Then is_LDown = False
-        If e.Button = MouseButtons.Right Then is_RDown = False
+        ' 離したボタン(Mono は押したままのボタンも e.Button に入れる)
+        Dim released As MouseButtons = e.Button And Not Control.MouseButtons
+        If (released And MouseButtons.Left) <> 0 Then is_LDown = False
+        If (released And MouseButtons.Right) <> 0 Then is_RDown = False
         If is_LRMode Then
             ' 最初に離した時だけ知らせ、両方離すまで他は無視
             If Not is_LRUpped Then
@@ -154,7 +157,7 @@ Public Class MasuClass
             If Not is_LDown And Not is_RDown Then
                 is_LRMode = False : is_LRUpped = False
             End If
-        ElseIf e.Button = MouseButtons.Left Then
+        ElseIf released = MouseButtons.Left Then
             If isIn Then
                 RaiseEvent masu_MouseUpped(v_id)
             ElseIf v_now_masu_view = -4 Then
