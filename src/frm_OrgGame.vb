@@ -22,9 +22,4 @@ Public Class frm_OrgGame
         isOK = True
         Me.Close()
     End Sub
-
-    Private Sub btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancel.Click
-        isOK = False
-        Me.Close()
-    End Sub
 End Class
