@@ -23,11 +23,12 @@ Public Class ConfigInfoClass
         Try
             s2 = New System.IO.FileStream(fname, IO.FileMode.Open)
             ' Through ByRef the loaded object replaces the caller's; if the file is missing or
-            ' cannot be read, the error is swallowed and the caller's object, with its field
-            ' defaults, stays.
+            ' cannot be read, the error is swallowed, the file closed, and the caller's object,
+            ' with its field defaults, stays.
             cls = CType(serializer2.Deserialize(s2), ConfigInfoData)
             s2.Close()
         Catch ex As Exception
+            If Not s2 Is Nothing Then s2.Close()
         End Try
 
         Dim arr_score As ArrayList

@@ -259,12 +259,13 @@ Public Class frm_BigMineMain
             game_status = 1
             Dim I_rk As Short
             For I_rk = 0 To id_count - 1
-                ' Handlers are removed from the old cells before the container is cleared. This
-                ' stops old cells from calling into the new board's state.
+                ' Handlers are removed from the old cells, and the cells disposed, before the container
+                ' is cleared. This stops old cells from calling into the new board's state.
                 RemoveHandler pbxs(I_rk).masu_MouseUpped, AddressOf masu_Upped
                 RemoveHandler pbxs(I_rk).masu_FlugMade, AddressOf flug_Made
                 RemoveHandler pbxs(I_rk).masu_MouseLRDownd, AddressOf masu_LRDownd
                 RemoveHandler pbxs(I_rk).masu_MouseLRUpped, AddressOf masu_LRUpped
+                pbxs(I_rk).Dispose()
             Next
             Me.pbx_masuContainer.Controls.Clear()
         End If
@@ -628,7 +629,8 @@ to_to_next:
             pbxs(masu_id).s_miru(ary.Count)
             If ary.Count = 0 Then
                 ' While soundSingleOn is set, the zero-open sound is skipped by the nested
-                ' openings that the cascade below sets off.
+                ' openings that the cascade below sets off. Only the opening that set it clears it.
+                Dim is_soundFirst As Boolean = Not soundSingleOn
                 If soundSingleOn = False Then
                     ssndObj.SoundZeroOpen()
                     soundSingleOn = True
@@ -636,7 +638,7 @@ to_to_next:
                 ' A block with no bomb neighbours opens every neighbour. This recurses through
                 ' masu_Upped_SUB2 into masu_Upped, so a large empty area makes deep recursion.
                 Me.masu_MAWARI(masu_id, Nothing, AddressOf masu_Upped_SUB2)
-                soundSingleOn = False
+                If is_soundFirst Then soundSingleOn = False
             End If
             ' OkOpenCount counts blocks, so a win means every non-bomb block is open, whatever the
             ' blocks' sizes.
@@ -1125,6 +1127,7 @@ to_to_next:
         frm_G.iniSet(confObj.orgTate, confObj.orgYoko, confObj.orgBombNum)
         frm_G.ShowDialog()
         If frm_G.isOK = False Then
+            frm_G.Dispose()
             Exit Sub
         End If
 
@@ -1166,8 +1169,8 @@ to_to_next:
         ' applies and time_s counts seconds.
         time_s += 0.1
         ' The display is repainted only when the whole number of seconds goes up.
-        If Me.time_i < time_s \ 1 Then
-            time_i = CShort(time_s \ 1)
+        If Me.time_i < Int(time_s) Then
+            time_i = CShort(Int(time_s))
             Me.pbx_TimeNum.Invalidate()
         End If
     End Sub

@@ -16,8 +16,8 @@ Public Class frm_hiscoreInput
 
     Private Sub frm_hiscoreInput_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Closed
 
-        ' Blanks the name only if no key was ever pressed and the initial designer text remains.
-        If Not flg And txt_name.Text = "名前を入力できます" Then
+        ' Blanks the name if the initial designer text remains, also after a key such as Enter.
+        If txt_name.Text = "名前を入力できます" Then
             txt_name.Text = ""
         End If
     End Sub

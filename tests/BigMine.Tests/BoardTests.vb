@@ -57,6 +57,7 @@ Public Class BoardTests
             Assert.Same(fld(frm, "LoadBmpCont03"), frm.pbx_cont.Image)
             start()
             Assert.NotSame(old, blocks(frm)(0))
+            Assert.True(old.IsDisposed)
             Assert.All(blocks(frm), Sub(b) Assert.Equal(CShort(-1), b.v_now_masu_view))
             Assert.False(frm.Timer1.Enabled)
             Assert.Equal(0.0F, fld(frm, "time_s"))
