@@ -45,12 +45,12 @@ Public Class SPMassHaitiClass
                 For j = 0 To room_h - 1 Step 2
                     tatamiH_arr.Add(New SPMassClass(2, 1, room_w, j))
                 Next
-                room_w += CShort(1)
+                room_w += 1
             Else
                 For j = 0 To room_w - 1 Step 2
                     tatamiH_arr.Add(New SPMassClass(1, 2, j, room_h))
                 Next
-                room_h += CShort(1)
+                room_h += 1
             End If
         Next
     End Sub

@@ -215,7 +215,6 @@ Public Class frm_BigMineMain
         pbx_BomNum.Image = bmp_liquid_main
         pbx_TimeNum.Image = bmp_liquid_main
 
-        nasm = Reflection.Assembly.GetExecutingAssembly() 'アセンブリを取得
         loadstream = nasm.GetManifestResourceStream(nasm.GetName().Name + ".cont01.bmp") 'リソース名からストリームを取得
         LoadBmpCont01 = New Bitmap(loadstream)
         loadstream.Close()
@@ -352,23 +351,23 @@ Public Class frm_BigMineMain
                 tmp_h = tmp_SPMassClass.h : tmp_w = tmp_SPMassClass.w
                 ' Pattern pieces are offsets from the start cell, so they can fall off the board.
                 ' The bounds test further down throws those pieces away one by one.
-                tmp_x = CShort(tmp_SPMassClass.x + kaishiX)
-                tmp_y = CShort(tmp_SPMassClass.y + kaishiY)
-                arr_num += CShort(1)
+                tmp_x = tmp_SPMassClass.x + kaishiX
+                tmp_y = tmp_SPMassClass.y + kaishiY
+                arr_num += 1
             ElseIf arr_num < arr_num_hint And cpst_flg = 2 Then
                 tmp_SPMassClass = CType(spMass_obj.tatamiH_arr(arr_num), SPMassHaitiClass.SPMassClass)
                 tmp_h = tmp_SPMassClass.h : tmp_w = tmp_SPMassClass.w
-                tmp_x = CShort(tmp_SPMassClass.x + kaishiX)
-                tmp_y = CShort(tmp_SPMassClass.y + kaishiY)
-                arr_num += CShort(1)
+                tmp_x = tmp_SPMassClass.x + kaishiX
+                tmp_y = tmp_SPMassClass.y + kaishiY
+                arr_num += 1
             ElseIf arr_num < arr_num_hint And cpst_flg = 3 Then
                 ' cpst_flg 3 reuses the same mat table turned on its side, with h and w swapped
                 ' and x and y swapped. Both orientations come from one table.
                 tmp_SPMassClass = CType(spMass_obj.tatamiH_arr(arr_num), SPMassHaitiClass.SPMassClass)
                 tmp_h = tmp_SPMassClass.w : tmp_w = tmp_SPMassClass.h
-                tmp_x = CShort(tmp_SPMassClass.y + kaishiX)
-                tmp_y = CShort(tmp_SPMassClass.x + kaishiY)
-                arr_num += CShort(1)
+                tmp_x = tmp_SPMassClass.y + kaishiX
+                tmp_y = tmp_SPMassClass.x + kaishiY
+                arr_num += 1
             Else
                 If confObj.SPBlockFlg = 1 Then
                     '複雑タイフーン
@@ -589,7 +588,7 @@ to_to_next:
 
 #Region "マスクリックイベント"
     Private Sub masu_Upped(ByVal masu_id As Short)
-        Dim stg_mark As Short = CShort(pbxs(masu_id).v_now_masu_view)
+        Dim stg_mark As Short = pbxs(masu_id).v_now_masu_view
         If game_status = 2 Then
             'gamestart
             game_status = 3 : Me.Timer1.Enabled = True
@@ -642,7 +641,7 @@ to_to_next:
             End If
             ' OkOpenCount counts blocks, so a win means every non-bomb block is open, whatever the
             ' blocks' sizes.
-            Me.OkOpenCount += CShort(1)
+            Me.OkOpenCount += 1
             'ゲームクリア
             If Me.OkOpenCount = id_count - bom_num Then
                 game_status = 4 : Me.Timer1.Enabled = False
@@ -848,19 +847,19 @@ to_to_next:
         ' A large neighbour touching several edge cells is visited once for each of them. That is
         ' why the callbacks that count skip ids they already hold.
         For hlp_wrk = 0 To CShort(mass_address(pbxs(masu_id).v_addressY, pbxs(masu_id).v_addressX).v_w - 1)
-            FUNC.Invoke(CShort(pbxs(masu_id).v_addressY - 1), CShort(pbxs(masu_id).v_addressX + hlp_wrk), arr)
+            FUNC.Invoke(CShort(pbxs(masu_id).v_addressY - 1), pbxs(masu_id).v_addressX + hlp_wrk, arr)
         Next
-        FUNC.Invoke(CShort(pbxs(masu_id).v_addressY - 1), CShort(pbxs(masu_id).v_addressX + mass_address(pbxs(masu_id).v_addressY, pbxs(masu_id).v_addressX).v_w), arr)
+        FUNC.Invoke(CShort(pbxs(masu_id).v_addressY - 1), pbxs(masu_id).v_addressX + mass_address(pbxs(masu_id).v_addressY, pbxs(masu_id).v_addressX).v_w, arr)
         For hlp_wrk = 0 To CShort(mass_address(pbxs(masu_id).v_addressY, pbxs(masu_id).v_addressX).v_h - 1)
-            FUNC.Invoke(CShort(pbxs(masu_id).v_addressY + hlp_wrk), CShort(pbxs(masu_id).v_addressX + mass_address(pbxs(masu_id).v_addressY, pbxs(masu_id).v_addressX).v_w), arr)
+            FUNC.Invoke(pbxs(masu_id).v_addressY + hlp_wrk, pbxs(masu_id).v_addressX + mass_address(pbxs(masu_id).v_addressY, pbxs(masu_id).v_addressX).v_w, arr)
         Next
-        FUNC.Invoke(CShort(pbxs(masu_id).v_addressY + mass_address(pbxs(masu_id).v_addressY, pbxs(masu_id).v_addressX).v_h), CShort(pbxs(masu_id).v_addressX + mass_address(pbxs(masu_id).v_addressY, pbxs(masu_id).v_addressX).v_w), arr)
+        FUNC.Invoke(pbxs(masu_id).v_addressY + mass_address(pbxs(masu_id).v_addressY, pbxs(masu_id).v_addressX).v_h, pbxs(masu_id).v_addressX + mass_address(pbxs(masu_id).v_addressY, pbxs(masu_id).v_addressX).v_w, arr)
         For hlp_wrk = mass_address(pbxs(masu_id).v_addressY, pbxs(masu_id).v_addressX).v_w - 1 To 0 Step -1
-            FUNC.Invoke(CShort(pbxs(masu_id).v_addressY + mass_address(pbxs(masu_id).v_addressY, pbxs(masu_id).v_addressX).v_h), CShort(pbxs(masu_id).v_addressX + hlp_wrk), arr)
+            FUNC.Invoke(pbxs(masu_id).v_addressY + mass_address(pbxs(masu_id).v_addressY, pbxs(masu_id).v_addressX).v_h, pbxs(masu_id).v_addressX + hlp_wrk, arr)
         Next
-        FUNC.Invoke(CShort(pbxs(masu_id).v_addressY + mass_address(pbxs(masu_id).v_addressY, pbxs(masu_id).v_addressX).v_h), CShort(pbxs(masu_id).v_addressX - 1), arr)
+        FUNC.Invoke(pbxs(masu_id).v_addressY + mass_address(pbxs(masu_id).v_addressY, pbxs(masu_id).v_addressX).v_h, CShort(pbxs(masu_id).v_addressX - 1), arr)
         For hlp_wrk = mass_address(pbxs(masu_id).v_addressY, pbxs(masu_id).v_addressX).v_h - 1 To 0 Step -1
-            FUNC.Invoke(CShort(pbxs(masu_id).v_addressY + hlp_wrk), CShort(pbxs(masu_id).v_addressX - 1), arr)
+            FUNC.Invoke(pbxs(masu_id).v_addressY + hlp_wrk, CShort(pbxs(masu_id).v_addressX - 1), arr)
         Next
     End Sub
 
@@ -893,7 +892,7 @@ to_to_next:
     ''' </summary>
     Private Sub masu_Upped_SUB2(ByVal row As Short, ByVal col As Short, ByRef arr As ArrayList)
         If row < 0 Or row > massRowCount - 1 Or col < 0 Or col > massColCount - 1 Then Exit Sub
-        Dim stg_mark As Short = CShort(pbxs(mass_address(row, col).v_id).v_now_masu_view)
+        Dim stg_mark As Short = pbxs(mass_address(row, col).v_id).v_now_masu_view
         If stg_mark = -1 Or stg_mark = -3 Or stg_mark = -4 Or _
            stg_mark = -6 Or stg_mark = -7 Or stg_mark = -9 Then
             masu_Upped(mass_address(row, col).v_id)
@@ -1175,7 +1174,7 @@ to_to_next:
         End If
     End Sub
     Private Sub pbx_TimeNum_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pbx_TimeNum.Paint
-        Dim gr As Object = e.Graphics
+        Dim gr As Graphics = e.Graphics
         Dim i2 As Short, i3 As Short
         i2 = Me.time_i
         ' The display stops at 999, but time_s keeps counting and is what gets stored as the best
