@@ -143,10 +143,10 @@ Public Class frm_BigMineMain
         'ボムカウント用bmp_numberの生成
         bmp_liquid_num = New Bitmap(10) {}
         Dim loadstream As System.IO.Stream
-        Dim i_jikan As Short
-        For i_jikan = 0 To 9
-            loadstream = nasm.GetManifestResourceStream(nasm.GetName().Name + ".liquid_num_" & i_jikan & ".bmp") 'リソース名からストリームを取得
-            bmp_liquid_num(i_jikan) = New Bitmap(loadstream)
+        Dim num_ind As Short
+        For num_ind = 0 To 9
+            loadstream = nasm.GetManifestResourceStream(nasm.GetName().Name + ".liquid_num_" & num_ind & ".bmp") 'リソース名からストリームを取得
+            bmp_liquid_num(num_ind) = New Bitmap(loadstream)
             loadstream.Close()
         Next
         'bmp_minus
@@ -156,10 +156,10 @@ Public Class frm_BigMineMain
 
         'カウンター枠の作成
         Dim lq_width As Short = 54 '横幅
-        Dim lq_meta As Short = 34 'サイズ
-        pbx_BomNum.Height = lq_meta : pbx_BomNum.Width = lq_width
-        pbx_TimeNum.Height = lq_meta : pbx_TimeNum.Width = lq_width
-        Dim bmp_liquid_main As New Bitmap(lq_width, lq_meta, Imaging.PixelFormat.Format32bppArgb)
+        Dim lq_height As Short = 34 '縦幅
+        pbx_BomNum.Height = lq_height : pbx_BomNum.Width = lq_width
+        pbx_TimeNum.Height = lq_height : pbx_TimeNum.Width = lq_width
+        Dim bmp_liquid_main As New Bitmap(lq_width, lq_height, Imaging.PixelFormat.Format32bppArgb)
         loadstream = nasm.GetManifestResourceStream(nasm.GetName().Name + ".liquid_num_frame.bmp") 'リソース名からストリームを取得
         Dim bmp_liquid_frame_orgin As New Bitmap(loadstream)
         loadstream.Close()
@@ -181,33 +181,33 @@ Public Class frm_BigMineMain
             Next
         Next
         For Lx = 0 To 3 '左
-            For Ly = 4 To lq_meta - 5
+            For Ly = 4 To lq_height - 5
                 bmp_liquid_main.SetPixel(Lx, Ly, bmp_liquid_frame_orgin.GetPixel(Lx, 5))
             Next
         Next
         For Lx = 4 To lq_width - 5 '中
-            For Ly = 4 To lq_meta - 5
+            For Ly = 4 To lq_height - 5
                 bmp_liquid_main.SetPixel(Lx, Ly, bmp_liquid_frame_orgin.GetPixel(5, 5))
             Next
         Next
         For Lx = lq_width - 4 To lq_width - 1 '右
-            For Ly = 4 To lq_meta - 5
+            For Ly = 4 To lq_height - 5
                 bmp_liquid_main.SetPixel(Lx, Ly, bmp_liquid_frame_orgin.GetPixel(15 + Lx - (lq_width - 1), 5))
             Next
         Next
         For Lx = 0 To 3 '左下
-            For Ly = lq_meta - 4 To lq_meta - 1
-                bmp_liquid_main.SetPixel(Lx, Ly, bmp_liquid_frame_orgin.GetPixel(Lx, 15 + Ly - (lq_meta - 1)))
+            For Ly = lq_height - 4 To lq_height - 1
+                bmp_liquid_main.SetPixel(Lx, Ly, bmp_liquid_frame_orgin.GetPixel(Lx, 15 + Ly - (lq_height - 1)))
             Next
         Next
         For Lx = 4 To lq_width - 5 '下
-            For Ly = lq_meta - 4 To lq_meta - 1
-                bmp_liquid_main.SetPixel(Lx, Ly, bmp_liquid_frame_orgin.GetPixel(5, 15 + Ly - (lq_meta - 1)))
+            For Ly = lq_height - 4 To lq_height - 1
+                bmp_liquid_main.SetPixel(Lx, Ly, bmp_liquid_frame_orgin.GetPixel(5, 15 + Ly - (lq_height - 1)))
             Next
         Next
         For Lx = lq_width - 4 To lq_width - 1 '右下
-            For Ly = lq_meta - 4 To lq_meta - 1
-                bmp_liquid_main.SetPixel(Lx, Ly, bmp_liquid_frame_orgin.GetPixel(15 + Lx - (lq_width - 1), 15 + Ly - (lq_meta - 1)))
+            For Ly = lq_height - 4 To lq_height - 1
+                bmp_liquid_main.SetPixel(Lx, Ly, bmp_liquid_frame_orgin.GetPixel(15 + Lx - (lq_width - 1), 15 + Ly - (lq_height - 1)))
             Next
         Next
         ' Both counters share one frame bitmap. Their Paint handlers draw the digits on top each
@@ -256,15 +256,15 @@ Public Class frm_BigMineMain
         If game_status = 1 Then Exit Sub
         If game_status >= 2 Then
             game_status = 1
-            Dim I_rk As Short
-            For I_rk = 0 To id_count - 1
+            Dim masu_ind As Short
+            For masu_ind = 0 To id_count - 1
                 ' Handlers are removed from the old cells, and the cells disposed, before the container
                 ' is cleared. This stops old cells from calling into the new board's state.
-                RemoveHandler pbxs(I_rk).masu_MouseUpped, AddressOf masu_Upped
-                RemoveHandler pbxs(I_rk).masu_FlugMade, AddressOf flug_Made
-                RemoveHandler pbxs(I_rk).masu_MouseLRDownd, AddressOf masu_LRDownd
-                RemoveHandler pbxs(I_rk).masu_MouseLRUpped, AddressOf masu_LRUpped
-                pbxs(I_rk).Dispose()
+                RemoveHandler pbxs(masu_ind).masu_MouseUpped, AddressOf masu_Upped
+                RemoveHandler pbxs(masu_ind).masu_FlugMade, AddressOf flug_Made
+                RemoveHandler pbxs(masu_ind).masu_MouseLRDownd, AddressOf masu_LRDownd
+                RemoveHandler pbxs(masu_ind).masu_MouseLRUpped, AddressOf masu_LRUpped
+                pbxs(masu_ind).Dispose()
             Next
             Me.pbx_masuContainer.Controls.Clear()
         End If
@@ -566,14 +566,14 @@ to_to_next:
         Else
             bom_num = CShort(id_count \ 5)
         End If
-        Dim max_rand As Short
+        Dim rand_id As Short
         row_ind = 0
         ' This keeps drawing until enough distinct blocks hold a bomb. The half-of-blocks cap
         ' leaves free blocks to hit, so the loop ends.
         While row_ind < Me.bom_num
-            max_rand = CShort(rand_obj.Next(0, id_count))
-            If pbxs(max_rand).v_is_bomb = False Then
-                pbxs(max_rand).v_is_bomb = True
+            rand_id = CShort(rand_obj.Next(0, id_count))
+            If pbxs(rand_id).v_is_bomb = False Then
+                pbxs(rand_id).v_is_bomb = True
                 row_ind += 1
             End If
         End While
@@ -606,15 +606,15 @@ to_to_next:
 
             pbxs(masu_id).s_miru(-11)
             ssndObj.SoundBomb()
-            Dim jikan As Short
-            For jikan = 0 To id_count - 1
-                pbxs(jikan).v_isEnd = True
-                If pbxs(jikan).v_now_masu_view = -2 And pbxs(jikan).v_is_bomb = False Then
+            Dim masu_ind As Short
+            For masu_ind = 0 To id_count - 1
+                pbxs(masu_ind).v_isEnd = True
+                If pbxs(masu_ind).v_now_masu_view = -2 And pbxs(masu_ind).v_is_bomb = False Then
                     '・ハタ地雷ではない場所のはたの上げ処理
-                    pbxs(jikan).s_miru(-13)
-                ElseIf (pbxs(jikan).v_now_masu_view = -1 Or pbxs(jikan).v_now_masu_view = -3) And pbxs(jikan).v_is_bomb = True Then
+                    pbxs(masu_ind).s_miru(-13)
+                ElseIf (pbxs(masu_ind).v_now_masu_view = -1 Or pbxs(masu_ind).v_now_masu_view = -3) And pbxs(masu_ind).v_is_bomb = True Then
                     '・ハタ地雷の上げ処理もしくは地雷処理
-                    pbxs(jikan).s_miru(-12)
+                    pbxs(masu_ind).s_miru(-12)
                 End If
             Next
             is_dead = 1 : pbx_cont.Image = LoadBmpCont03
@@ -645,9 +645,9 @@ to_to_next:
             'ゲームクリア
             If Me.OkOpenCount = id_count - bom_num Then
                 game_status = 4 : Me.Timer1.Enabled = False
-                Dim jikan As Short
-                For jikan = 0 To id_count - 1
-                    pbxs(jikan).v_isEnd = True
+                Dim masu_ind As Short
+                For masu_ind = 0 To id_count - 1
+                    pbxs(masu_ind).v_isEnd = True
                 Next
                 is_dead = 2
                 If confObj.LV = 1 Then
@@ -1175,17 +1175,17 @@ to_to_next:
     End Sub
     Private Sub pbx_TimeNum_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pbx_TimeNum.Paint
         Dim gr As Graphics = e.Graphics
-        Dim i2 As Short, i3 As Short
-        i2 = Me.time_i
+        Dim time_disp As Short, int1_bmp As Short
+        time_disp = Me.time_i
         ' The display stops at 999, but time_s keeps counting and is what gets stored as the best
         ' time.
-        If i2 > 999 Then i2 = 999
-        i3 = CShort(i2 \ 100)
-        gr.DrawImage(bmp_liquid_num(i3), 5, 5, 14, 24)
-        i3 = CShort((i2 Mod 100) \ 10)
-        gr.DrawImage(bmp_liquid_num(i3), 20, 5, 14, 24)
-        i3 = CShort(i2 Mod 10)
-        gr.DrawImage(bmp_liquid_num(i3), 35, 5, 14, 24)
+        If time_disp > 999 Then time_disp = 999
+        int1_bmp = CShort(time_disp \ 100)
+        gr.DrawImage(bmp_liquid_num(int1_bmp), 5, 5, 14, 24)
+        int1_bmp = CShort((time_disp Mod 100) \ 10)
+        gr.DrawImage(bmp_liquid_num(int1_bmp), 20, 5, 14, 24)
+        int1_bmp = CShort(time_disp Mod 10)
+        gr.DrawImage(bmp_liquid_num(int1_bmp), 35, 5, 14, 24)
     End Sub
     Private Sub menu_Hiscore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menu_Hiscore.Click
         Me.showHiScore()
